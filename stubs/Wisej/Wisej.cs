@@ -17,7 +17,7 @@ namespace Wisej.Web
 {
     public enum Orientation { Horizontal, Vertical }
 
-    public enum AutoScaleMode { None, Font, Dpi, Inherit }
+    public enum AutoScaleMode { None, Font }
 
     public class Control : Component
     {
@@ -25,7 +25,6 @@ namespace Wisej.Web
         public Point Location { get; set; }
         public Size Size { get; set; }
         public int TabIndex { get; set; }
-        public List<Control> Controls { get; } = new();
         public void SuspendLayout() { }
         public void ResumeLayout(bool performLayout) { }
     }
@@ -38,6 +37,7 @@ namespace Wisej.Web
         public Size ClientSize { get; set; }
         public SizeF AutoScaleDimensions { get; set; }
         public AutoScaleMode AutoScaleMode { get; set; }
+        public List<Control> Controls { get; } = new();
         public void Show() => Shown?.Add(this);
     }
 
@@ -95,7 +95,6 @@ namespace Wisej.Core
                     .Append(Box(Part(split.SplitterDistance, split.SplitterWidth), "background:#ccc", "Splitter") + "</div>")
                     .Append(Box(Part(end, length - end), "border:1px solid #999", "Panel2") + "</div>");
             }
-            foreach (var child in control.Controls) Render(html, child);
             html.Append("</div>");
         }
 
