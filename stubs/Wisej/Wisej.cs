@@ -17,7 +17,7 @@ namespace Wisej.Web
 {
     public enum Orientation { Horizontal, Vertical }
 
-    public enum AutoScaleMode { None, Font }
+    public enum AutoScaleMode { Font }
 
     public class Control : Component
     {
