@@ -4,8 +4,7 @@ namespace testsplitter
     {
         public static void Main()
         {
-            var instance = new Window1();
-            instance.Show();
+            new Window1().Show();
         }
     }
 }
