@@ -1,5 +1,4 @@
 using System.Diagnostics;
-using System.Runtime.CompilerServices;
 using Wisej.Web;
 using Microsoft.VisualBasic.CompilerServices;
 using System.Drawing;
@@ -20,7 +19,6 @@ namespace testsplitter
                 return _SplitContainer1;
             }
 
-            [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
                 _SplitContainer1 = value;
@@ -36,7 +34,6 @@ namespace testsplitter
                 return _SplitContainer2;
             }
 
-            [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
                 _SplitContainer2 = value;
